@@ -1,5 +1,6 @@
 Public Class frmCopyPasteCells
     Dim strWin As String
+    Dim strCopyWin As String
     Dim strSelection As String
     Dim intSelection As Integer
     Dim blnIndex As Boolean
@@ -66,6 +67,14 @@ Public Class frmCopyPasteCells
         Catch ex As Exception
             MsgBox("Error: " & ex.Message & vbCrLf & "Regarding this error: " & vbCrLf & "If the correct window name has been selected in the drop box then try closing and re-opening the program")
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Activates the window whose title is, starts with or ends with strWindowName; a failure goes
+    ''' to the caller's Catch.
+    ''' </summary>
+    Private Sub ActivateWindow(ByVal strWindowName As String)
+        AppActivate(strWindowName)
     End Sub
 
     Private Function ClipboardText() As String
