@@ -66,9 +66,11 @@ Public Class MainWindowTests
     <Fact>
     Public Sub RefreshListsTheWindowsAgainWithoutDuplicates()
         Dim count = _form.cboWindow.Items.Count
+        _form.cboWindow.Items.Add("Closed window")
         Click(_form.cmdRefresh)
         Click(_form.cmdRefresh)
         Assert.Equal(count, _form.cboWindow.Items.Count)
+        Assert.DoesNotContain("Closed window", _form.cboWindow.Items.Cast(Of String)())
     End Sub
 
     <Fact>
