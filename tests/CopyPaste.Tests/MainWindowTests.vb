@@ -36,8 +36,9 @@ Public Class MainWindowTests
         Next
     End Sub
 
-    Private Sub Click(button As Button, ParamArray answers As String())
-        Using New DialogAnswers(answers)
+    ''' <summary>Clicks the button; a message box it opens is closed, so that the assertions tell.</summary>
+    Private Sub Click(button As Button)
+        Using New DialogAnswers("OK")
             button.PerformClick()
             Pump()
         End Using
