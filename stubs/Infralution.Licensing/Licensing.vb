@@ -40,10 +40,7 @@ Namespace Infralution.Licensing.Forms
     End Class
 
     Public Class RegistryEvaluationMonitor
-        Public ReadOnly Name As String
-
         Public Sub New(ByVal name As String)
-            Me.Name = name
         End Sub
     End Class
 

@@ -37,12 +37,13 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>Clicks the button; a message box it opens is closed, so that the assertions tell.</summary>
-    Private Sub Click(button As Button)
-        Using New DialogAnswers("OK")
+    Private Function Click(button As Button) As DialogAnswers
+        Using answers As New DialogAnswers("OK")
             button.PerformClick()
             Pump()
+            Return answers
         End Using
-    End Sub
+    End Function
 
     Private Sub Choose(title As String)
         _form.cboWindow.Items.Add(title)
@@ -139,9 +140,7 @@ Public Class MainWindowTests
     Public Sub PasteIsRefusedIntoTheWindowLoadedFrom()
         OpenWindow("Source")
         LoadFrom("Source", "a" & vbCrLf & "b" & vbCrLf)
-        Dim answers As New DialogAnswers("OK")
-        _form.cmdPaste.PerformClick()
-        answers.Dispose()
+        Dim answers = Click(_form.cmdPaste)
         Assert.StartsWith("Copy and paste window cannot be the same", answers.Messages.Single())
         Assert.Equal(0, _form.lstItems.SelectedIndex)
     End Sub
