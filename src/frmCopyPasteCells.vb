@@ -20,11 +20,11 @@ Public Class frmCopyPasteCells
             ' title.
             strCopyWin = strWin
 
-            ' Excel titles are split on "-", and the first part without " Excel" is taken as the
-            ' workbook name. For example, "Book1 - Excel" gives "Book1 " and " Excel", so "Book1"
-            ' is activated.
+            ' Excel titles are split on " - ", so a hyphen within the workbook name is kept, and the
+            ' first part without " Excel" is taken as the workbook name. For example,
+            ' "Microsoft Excel - Book1" gives "Microsoft Excel" and "Book1", so "Book1" is activated.
             If InStr(strWin, " Excel", CompareMethod.Text) > 0 Then
-                strExcelItems = strWin.Split("-"c)
+                strExcelItems = Split(strWin, " - ")
                 For i = 0 To UBound(strExcelItems)
                     If InStr(strExcelItems(i), " Excel", CompareMethod.Text) = 0 Then 'get rid of the word excel
                         strExcelWBName = Trim(strExcelItems(i))

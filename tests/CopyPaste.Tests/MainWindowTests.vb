@@ -95,11 +95,12 @@ Public Class MainWindowTests
     End Sub
 
     <Theory>
-    <InlineData("Book1 - Excel")>
-    <InlineData("Microsoft Excel - Book1")>
-    Public Sub LoadActivatesTheExcelWorkbookByItsName(title As String)
+    <InlineData("Book1 - Excel", "Other")>
+    <InlineData("Microsoft Excel - Book1", "Other")>
+    <InlineData("Sales-2024-01.xlsx - Excel", "Sales")>
+    Public Sub LoadActivatesTheExcelWorkbookByItsName(title As String, other As String)
         Dim workbook = OpenWindow(title).FindForm()
-        OpenWindow("Other")
+        OpenWindow(other)
         Dim activated = 0
         AddHandler workbook.Activated, Sub() activated += 1
         LoadFrom(title, "x" & vbCrLf)
