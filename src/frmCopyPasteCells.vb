@@ -159,15 +159,13 @@ Public Class frmCopyPasteCells
     End Sub
     Private Sub reloadWindowNames()
         Dim k As System.Diagnostics.Process
-        Dim strWinName As String = Nothing
         Try
             ' Only processes with a main window title are listed. Existing entries are kept, so
             ' callers clear the combo box first to avoid duplicates.
             For Each k In Process.GetProcesses
 
                 If k.MainWindowTitle <> vbNullString Then
-                    strWinName = k.MainWindowTitle
-                    cboWindow.Items.Add(strWinName)
+                    cboWindow.Items.Add(k.MainWindowTitle)
                 End If
             Next
         Catch ex As Exception
